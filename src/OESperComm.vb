@@ -233,7 +233,7 @@ Public Class OESperComm
         ' Brand description comes through a left join here, so a stored rate still shows when its
         ' brand is cancelled. Two stored rows for one brand appear as their sum.
         mQuery = mQuery & "select a.brandcode,b.branddesc,a.commpct "
-        mQuery = mQuery & "from (glspercomm a "
+        mQuery = mQuery & "from (glspercomm" & sYearTag & " a "
         mQuery = mQuery & "left join icitembrands b on b.brandcode=a.brandcode) "
         mQuery = mQuery & "where (a.iscancel is null or a.iscancel<=0) and a.brancode=" & sBranCode & " and a.spercode='" & spercode.Text.Replace("'", "''") & "' "
         mQuery = mQuery & ") dt "
@@ -355,7 +355,28 @@ Public Class OESperComm
         Dim bal As String = ""
 
         bal = HelpShow("brancode", Me.Name, brancode.Text, "brancode")
-        If Len(Trim(bal)) > 0 Then brancode.Text = bal
+        If Len(Trim(bal)) > 0 Then brancode.Text = bal : sBranCode = bal
     End Sub
+
+    ''' <summary>
+    ''' Export to Excel: writes the grid as shown, header texts first, to a CSV file that Excel
+    ''' opens.
+    ''' </summary>
+    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
+        Using dlg As New SaveFileDialog
+            dlg.Filter = "CSV (*.csv)|*.csv"
+            If dlg.ShowDialog() <> DialogResult.OK Then Exit Sub
+            Using sw As New System.IO.StreamWriter(dlg.FileName)
+                sw.WriteLine(String.Join(",", DataGridView1.Columns.Cast(Of DataGridViewColumn).Select(Function(c) CsvField(c.HeaderText))))
+                For Each row As DataGridViewRow In DataGridView1.Rows
+                    sw.WriteLine(String.Join(",", row.Cells.Cast(Of DataGridViewCell).Select(Function(c) CsvField(c.FormattedValue))))
+                Next
+            End Using
+        End Using
+    End Sub
+
+    Private Function CsvField(ByVal value As Object) As String
+        Return """" & CStr(value).Replace("""", """""") & """"
+    End Function
 
 End Class

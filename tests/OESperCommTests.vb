@@ -231,4 +231,45 @@ Public Class OESperCommTests
         Assert.Same(frm.DataGridView1, frm.ActiveControl)
         Assert.Equal(1, frm.DataGridView1.CurrentCell.RowIndex)
     End Sub
+
+    <Fact>
+    Public Sub SwitchBranch_SavesAndRefreshesThatBranch()
+        Open()
+        AnswerHelp(-1)
+        frm.cmdSwBranch.PerformClick()
+        Assert.Equal("1", sBranCode)
+        AnswerHelp(1)
+        frm.cmdSwBranch.PerformClick()
+        Assert.Equal("2", frm.brancode.Text)
+        Refresh("S1")
+        Assert.Equal("1|1|Acme|7.5000;2|2|Bolt|0", Grid())
+        frm.DataGridView1.Rows(1).Cells("commpct").Value = "4"
+        frm.cmdSav.PerformClick()
+        Assert.Equal("1,S1,2,2.5000;1,S1,4,1.0000;2,S1,1,7.5000;2,S1,2,4.0000", Stored())
+    End Sub
+
+    <Fact>
+    Public Sub YearTag_SavedRateShowsAgainOnRefresh()
+        Assert.Equal("", exec_sql(dsnCompType, dsnCompStr, "drop table if exists glspercomm_y, glaccts_y; create table glspercomm_y (like glspercomm); create table glaccts_y (like glaccts)"))
+        sYearTag = "_y"
+        Open()
+        Refresh("S1")
+        frm.DataGridView1.Rows(0).Cells("commpct").Value = "3"
+        frm.cmdSav.PerformClick()
+        Refresh("S1")
+        Assert.Equal("1|1|Acme|3.0000;2|2|Bolt|0", Grid())
+    End Sub
+
+    <Fact>
+    Public Sub Export_WritesHeaderAndRowsToTheChosenFile()
+        Open()
+        Refresh("S1")
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".csv")
+        Answer(Sub(dlg)
+                   SendKeys.SendWait(path)
+                   dlg.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
+               End Sub)
+        frm.ToolStripMenuItem1.PerformClick()
+        Assert.Equal({"""#."",""Code"",""Description"",""Commission %""", """1"",""1"",""Acme"",""0""", """2"",""2"",""Bolt"",""2.5000""", """3"",""4"",""Gone"",""1.0000"""}, IO.File.ReadAllLines(path))
+    End Sub
 End Class
