@@ -25,22 +25,22 @@ Public Class OESperComm
             Case Keys.Enter
                 Select Case Me.ActiveControl.GetType.Name.Trim.ToString.ToUpper
                     Case "NumericUpDown".ToUpper
-                        SendKeys.sEnd("{tab}")
+                        SendKeys.Send("{tab}")
                         Return True
                     Case "TextBox".ToUpper
-                        SendKeys.sEnd("{tab}")
+                        SendKeys.Send("{tab}")
                         Return True
                     Case "RadioButton".ToUpper
-                        SendKeys.sEnd("{tab}")
+                        SendKeys.Send("{tab}")
                         Return True
                     Case "DateTimePicker".ToUpper
-                        SendKeys.sEnd("{tab}")
+                        SendKeys.Send("{tab}")
                         Return True
                     Case "ComboBox".ToUpper
-                        SendKeys.sEnd("{tab}")
+                        SendKeys.Send("{tab}")
                         Return True
                     Case "Checkbox".ToUpper
-                        SendKeys.sEnd("{tab}")
+                        SendKeys.Send("{tab}")
                         Return True
                     Case "TabControl".ToUpper
                         SendKeys.Send("{tab}")
