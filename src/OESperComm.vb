@@ -23,7 +23,7 @@ Public Class OESperComm
         nKeyCode = msg.WParam.ToInt32
         Select Case nKeyCode
             Case Keys.Enter
-                Select Case Me.ActiveControl.GetType.Name.Trim.ToString.ToUpper
+                Select Case Me.ActiveControl.GetType.Name.ToUpper
                     Case "NumericUpDown".ToUpper
                         SendKeys.Send("{tab}")
                         Return True
@@ -60,7 +60,7 @@ Public Class OESperComm
         Dim dllFile As String
         Dim vernum As String
         vernum = ""
-        dllFile = Me.[GetType]().Assembly.GetName().Name
+        dllFile = Me.GetType().Assembly.GetName().Name
         dllFile = dllFile & ".dll"
 
         ' If the component file isn't found, the title carries no version number.
@@ -248,7 +248,7 @@ Public Class OESperComm
             If Not IsDBNull(dt.Rows(i).Item("brandcode")) Then
                 mtranno = mtranno + 1
                 ' A null description shows as a single space and a null rate as 0.
-                Dim row As String() = New String() {[mtranno], CStr(IIf(IsDBNull(dt.Rows(i).Item("brandcode")), " ", dt.Rows(i).Item("brandcode"))), CStr(IIf(IsDBNull(dt.Rows(i).Item("branddesc")), " ", dt.Rows(i).Item("branddesc"))), CStr(IIf(IsDBNull(dt.Rows(i).Item("commpct")), 0, dt.Rows(i).Item("commpct")))}
+                Dim row As String() = New String() {mtranno, CStr(IIf(IsDBNull(dt.Rows(i).Item("brandcode")), " ", dt.Rows(i).Item("brandcode"))), CStr(IIf(IsDBNull(dt.Rows(i).Item("branddesc")), " ", dt.Rows(i).Item("branddesc"))), CStr(IIf(IsDBNull(dt.Rows(i).Item("commpct")), 0, dt.Rows(i).Item("commpct")))}
                 DataGridView1.Rows.Add(row)
             End If
         Next
@@ -280,14 +280,12 @@ Public Class OESperComm
         ' Save needs at least one grid row and a salesperson code; either failure stops before any
         ' SQL runs.
         If misErrors <= 0 And DataGridView1.Rows.Count <= 0 Then
-            Dim sMsg As VariantType
-            sMsg = MsgBox("No Child Transactions exist, save will not process further", MsgBoxStyle.OkOnly, "WARNING")
+            MsgBox("No Child Transactions exist, save will not process further", MsgBoxStyle.OkOnly, "WARNING")
             misErrors = misErrors + 1
         End If
 
         If misErrors <= 0 And Len(Trim(spercode.Text)) <= 0 Then
-            Dim sMsg As VariantType
-            sMsg = MsgBox("Invalid Code, Document cannot be Saved!", MsgBoxStyle.OkOnly, "WARNING")
+            MsgBox("Invalid Code, Document cannot be Saved!", MsgBoxStyle.OkOnly, "WARNING")
             misErrors = misErrors + 1
         End If
 
