@@ -360,7 +360,7 @@ Public Class OESperComm
     ''' Export to Excel: writes the grid as shown, header texts first, to a CSV file that Excel
     ''' opens.
     ''' </summary>
-    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
+    Private Sub ExportToExcelToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportToExcelToolStripMenuItem.Click
         Using dlg As New SaveFileDialog
             dlg.Filter = "CSV (*.csv)|*.csv"
             If dlg.ShowDialog() <> DialogResult.OK Then Exit Sub

@@ -269,7 +269,7 @@ Public Class OESperCommTests
                    SendKeys.SendWait(path)
                    dlg.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
                End Sub)
-        frm.ToolStripMenuItem1.PerformClick()
+        frm.ExportToExcelToolStripMenuItem.PerformClick()
         Assert.Equal({"""#."",""Code"",""Description"",""Commission %""", """1"",""1"",""Acme"",""0""", """2"",""2"",""Bolt"",""2.5000""", """3"",""4"",""Gone"",""1.0000"""}, IO.File.ReadAllLines(path))
     End Sub
 End Class
