@@ -141,10 +141,10 @@ Public Class OESperComm
 
     ''' <summary>
     ''' Save reads cells by the column names brandcode and commpct, so those names must stay in step
-    ''' with cmdsav_Click.
+    ''' with cmdSav_Click.
     ''' </summary>
     Private Sub SetupGridView()
-        ' Setup the Order grid view.
+        ' Set up the commission grid view.
         Dim tran_no As New DataGridViewTextBoxColumn
         Dim brandcode, branddesc As New DataGridViewTextBoxColumn
         Dim commpct As New DataGridViewNumericTextBoxColumn
@@ -271,7 +271,7 @@ Public Class OESperComm
         spercode.Focus()
     End Sub
 
-    Private Sub cmdsav_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSav.Click
+    Private Sub cmdSav_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSav.Click
         Dim mrec As Integer
         Dim mSql As String
         ' VariantType.Empty is 0; misErrors is used as an error count from here on.
@@ -337,7 +337,7 @@ Public Class OESperComm
         End If
     End Sub
 
-    Private Sub cmdExt_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExt.Click
+    Private Sub cmdExt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExt.Click
         Me.Close()
     End Sub
 
